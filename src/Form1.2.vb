@@ -1,0 +1,326 @@
+Imports System.Math
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Private Sub ToolStripMenuItem3_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem3.Click
+        Dim t As Integer
+
+        ' The band arrays are read from index 1 through QSOCount. A count of 0 draws nothing.
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "80M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Green, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                ' Longit and Latit are used as pixel positions as they are, with no scaling here.
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                ' A 1x1 ellipse drawn with a 3-pixel pen shows up as a small dot.
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+
+    End Sub
+
+    Private Sub ClearMapToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ClearMapToolStripMenuItem.Click
+        ' Dots drawn through CreateGraphics are not kept by the form, so the repaint triggered
+        ' here wipes all plotted contacts.
+        Me.Invalidate()
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Confirmed QSOs: " & GlobalVariables.QSLCount
+        Label10.Text = ""
+        Label11.Text = ""
+        Label12.Text = ""
+        ' The clear entry disables itself once the map has been cleared.
+        Me.ClearMapToolStripMenuItem.Enabled = False
+    End Sub
+
+
+    Private Sub ToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem2.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "160M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Red, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+
+    End Sub
+
+    Private Sub ToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem4.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "60M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Black, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
+    Private Sub ToolStripMenuItem5_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem5.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "40M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Blue, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
+    Private Sub ToolStripMenuItem6_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem6.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "30M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Brown, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
+    Private Sub ToolStripMenuItem7_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem7.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "20M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Fuchsia, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
+    Private Sub MToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "17M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Lime, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
+    Private Sub MToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem1.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "15M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.MediumPurple, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
+    Private Sub MToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem2.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "12M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.HotPink, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+
+    End Sub
+
+    Private Sub MToolStripMenuItem3_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem3.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "10M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.LightGreen, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
+    Private Sub MToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem4.Click
+        Dim t As Integer
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = "6M" Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.Salmon, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+
+    End Sub
+
+    ''' <summary>
+    ''' Reads the log named in Label2 directly rather than using GlobalVariables, so it counts only
+    ''' CW lines that also carry a latitude, not the whole log.
+    ''' </summary>
+    Private Sub CWToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CWToolStripMenuItem.Click
+        Dim i As Integer = 0
+        Dim j As Integer
+        Dim cont As Integer
+        Dim confirmed As Integer = 0
+        Dim st As String
+        Dim slik As Single
+        Dim h As Integer
+        Dim osx As Single
+        Dim fs As Object
+        Dim a As Object
+        Dim FileName As Object
+        Dim StringX As Object
+        FileName = Label2.Text
+
+        fs = CreateObject("Scripting.FileSystemObject")
+        a = fs.OpenTextFile(FileName, 1) 'openix file for reading (1), writing, (2) or appending (8)
+        Do Until a.AtEndOfStream
+            StringX = a.ReadLine
+            h = Len(StringX) - 1
+            ' InStr with compare mode 1 is a text comparison, so ">CW" and "LAT:" match in any
+            ' letter case. Lines lacking either are skipped, but the label below is still
+            ' refreshed.
+            If Len(StringX) > 0 AndAlso ((InStr(1, StringX, ">CW", 1) > 0) And (InStr(1, StringX, "LAT:", 1) > 0)) Then
+                ' The search starts at index 1 and covers h = length - 1 characters, which is the
+                ' rest of the line.
+                j = StringX.IndexOf("LAT:", 1, h)
+                j = j + 4
+                ' The field length has one or two digits. One digit is assumed when a ">" directly
+                ' follows the first digit. For example, in "LAT:6>45.123" cont becomes 6, j then
+                ' moves past "6>", and the value read is "45.123".
+                If StringX.substring(j + 1, 1) = ">" Then
+                    st = StringX.substring(j, 1)
+                    cont = CInt(st)
+                Else
+                    st = StringX.substring(j, 2)
+                    cont = CInt(st)
+                End If
+                If StringX.substring(j + 1, 1) = ">" Then j = j + 2 Else j = j + 3 'LAT is in the first position, so we proced accordingly. "cont" now holds the length of the value for LAT, we can extract it
+                ' Assigning the string to a Single converts it using the current culture. The dot
+                ' is swapped for a comma, so the value only parses where the comma is the decimal
+                ' separator.
+                st = StringX.substring(j, cont) : st = st.Replace(".", ",") : osx = st
+
+                ' The LNG field is parsed the same way as LAT, including the one- or two-digit
+                ' length rule.
+                j = StringX.IndexOf("LNG:", 1, h)
+                j = j + 4
+                If StringX.substring(j + 1, 1) = ">" Then
+                    st = StringX.substring(j, 1) : cont = CInt(st)
+                Else
+                    st = StringX.substring(j, 2) : cont = CInt(st)
+                End If
+                If StringX.substring(j + 1, 1) = ">" Then j = j + 2 Else j = j + 3
+                st = StringX.substring(j, cont) : st = st.Replace(".", ",") : slik = st
+                ' Maps longitude to an X pixel. For example, 10 gives 399 - 22.33 = 376.67.
+                slik = 399 - (slik * 2.233)
+                ' Maps latitude to a Y pixel around 222. For example, 45 gives 222 - 99.9 = 122.1
+                ' and -30 gives 222 + 66.6 = 288.6. Only nonzero latitudes are mapped, so a
+                ' latitude of exactly 0 leaves Y at 0.
+                If osx > 0 Then osx = 222 - (osx * 2.22)
+                If osx < 0 Then osx = Abs(osx) : osx = 222 + (osx * 2.22)
+                ' Counts the contact as confirmed only when this exact tag text appears on the
+                ' same line, compared case-insensitively.
+                If InStr(1, StringX, "<QSL_RCVD:1>Y", 1) > 0 Then confirmed = confirmed + 1
+                i = i + 1
+                Dim g As Graphics
+                Dim brush1 As New Pen(Color.DarkTurquoise, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                ' Assigning a Single to an Integer field rounds to the nearest whole pixel, with
+                ' halves going to the even number.
+                rect1.X = slik
+                rect1.Y = osx
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+            ' This runs once per line read, so the label shows running totals while the file is
+            ' processed.
+            Label1.Text = "Number of QSOs: " & i & " - Number of Confirmed QSOs: " & confirmed
+        Loop
+        a.Close()
+
+    End Sub
+
+End Class
