@@ -233,11 +233,36 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub MToolStripMenuItem5_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem5.Click, CmToolStripMenuItem.Click, CmToolStripMenuItem1.Click
+        Dim t As Integer
+        ' The item's text in upper case, "2M", "70CM" or "13CM", is the band string to match.
+        Dim BandName As String = UCase(sender.Text)
+        Dim BandColor As Color = Color.OldLace
+        If BandName = "70CM" Then BandColor = Color.Aqua
+        If BandName = "13CM" Then BandColor = Color.Peru
+        For t = 1 To GlobalVariables.QSOCount
+            If GlobalVariables.band(t) = BandName Then
+                Dim g As Graphics
+                Dim brush1 As New Pen(BandColor, 3)
+                g = Me.CreateGraphics()
+                Dim rect1 As Rectangle
+                rect1.X = GlobalVariables.Longit(t)
+                rect1.Y = GlobalVariables.Latit(t)
+                rect1.Width = 1
+                rect1.Height = 1
+                g.DrawEllipse(brush1, rect1)
+            End If
+        Next
+        Dim y As Integer
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+    End Sub
+
     ''' <summary>
     ''' Reads the log named in Label2 directly rather than using GlobalVariables, so it counts only
-    ''' CW lines that also carry a latitude, not the whole log.
+    ''' CW lines that also carry a latitude, not the whole log. SSB and Digital take the same path
+    ''' with their own mode test and colour.
     ''' </summary>
-    Private Sub CWToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CWToolStripMenuItem.Click
+    Private Sub CWToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CWToolStripMenuItem.Click, SSBToolStripMenuItem.Click, DigitalToolStripMenuItem.Click
         Dim i As Integer = 0
         Dim j As Integer
         Dim cont As Integer
@@ -250,6 +275,10 @@ Partial Public Class Form1
         Dim a As Object
         Dim FileName As Object
         Dim StringX As Object
+        Dim ModeFound As Boolean
+        Dim ModeColor As Color = Color.DarkTurquoise
+        If sender Is SSBToolStripMenuItem Then ModeColor = Color.Gold
+        If sender Is DigitalToolStripMenuItem Then ModeColor = Color.OrangeRed
         FileName = Label2.Text
 
         fs = CreateObject("Scripting.FileSystemObject")
@@ -257,10 +286,16 @@ Partial Public Class Form1
         Do Until a.AtEndOfStream
             StringX = a.ReadLine
             h = Len(StringX) - 1
-            ' InStr with compare mode 1 is a text comparison, so ">CW" and "LAT:" match in any
+            ' Digital is any mode that is none of CW, SSB, AM and FM.
+            If sender Is DigitalToolStripMenuItem Then
+                ModeFound = InStr(1, StringX, "MODE:", 1) > 0 And InStr(1, StringX, ">CW", 1) = 0 And InStr(1, StringX, ">SSB", 1) = 0 And InStr(1, StringX, ">AM", 1) = 0 And InStr(1, StringX, ">FM", 1) = 0
+            Else
+                ModeFound = InStr(1, StringX, ">" & sender.Text, 1) > 0
+            End If
+            ' InStr with compare mode 1 is a text comparison, so the mode and "LAT:" match in any
             ' letter case. Lines lacking either are skipped, but the label below is still
             ' refreshed.
-            If Len(StringX) > 0 AndAlso ((InStr(1, StringX, ">CW", 1) > 0) And (InStr(1, StringX, "LAT:", 1) > 0)) Then
+            If Len(StringX) > 0 AndAlso (ModeFound And (InStr(1, StringX, "LAT:", 1) > 0)) Then
                 ' The search starts at index 1 and covers h = length - 1 characters, which is the
                 ' rest of the line.
                 j = StringX.IndexOf("LAT:", 1, h)
@@ -304,7 +339,7 @@ Partial Public Class Form1
                 If InStr(1, StringX, "<QSL_RCVD:1>Y", 1) > 0 Then confirmed = confirmed + 1
                 i = i + 1
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.DarkTurquoise, 3)
+                Dim brush1 As New Pen(ModeColor, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 ' Assigning a Single to an Integer field rounds to the nearest whole pixel, with

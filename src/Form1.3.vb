@@ -300,8 +300,8 @@ Partial Public Class Form1
         Label10.Text = ""
 
 
-        ' Index 0 is included, and the same index is used for Curves and for GlobalVariables.band,
-        ' so both must be in the same order.
+        ' Paths are numbered from 0, and the loader keeps each path's band one row past it in
+        ' Curves.band.
         For lat = 0 To Curves.reported
 
             ' This handler blocks the UI thread. Refreshing the label every 50 curves keeps the
@@ -333,7 +333,7 @@ Partial Public Class Form1
 
             ' Unlisted bands keep DarkTurquoise. 80M and 10M use different colours here than in
             ' the slow plot, so change both routines together.
-            Select Case GlobalVariables.band(lat)
+            Select Case Curves.band(lat + 1)
 
                 Case "160M"
                     myPen2 = New Pen(Color.Red, 3)

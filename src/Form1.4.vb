@@ -216,7 +216,7 @@ Partial Public Class Form1
                 gridvar = 0
                 ' Searches the grids stored so far. On a match, gridtest keeps that slot index for
                 ' the branch below.
-                For gridtest = 1 To GlobalVariables.j
+                For gridtest = 1 To GlobalVariables.j - 1
                     If grid = GlobalVariables.Grid(gridtest) Then
                         gridvar = 1
                         Exit For
@@ -361,12 +361,13 @@ Partial Public Class Form1
                             crr = 20
                     End Select
 
-                    ' Any character outside uppercase A to R or 0 to 9 leaves its offset at -1.
-                    ' Such a line is counted in QSOCount but stores no point.
-                    If (mhz14 < 0 Or mhz17 < 0 Or mhz18 < 0 Or crr < 0) And grid <> "RR73" Then
+                    ' Any character outside uppercase A to R or 0 to 9 leaves its offset at -1, and
+                    ' an RR73 sign-off is not a grid. Such a line is counted in QSOCount but stores
+                    ' no point.
+                    If (mhz14 < 0 Or mhz17 < 0 Or mhz18 < 0 Or crr < 0) Or grid = "RR73" Then
                         FT8feld = 900
                         line = 700
-                    ElseIf gridvar = 0 Then
+                    Else
                         ' The report is the number ending at column 36, and scanning back to the
                         ' preceding space finds its start. For " -12" at columns 33 to 36, pld =
                         ' 33, the length is 4, and CShort gives -12. A line with no space at or
@@ -377,22 +378,25 @@ Partial Public Class Form1
                         End While
                         reportLength = 37 - pld
                         report = CShort(s1.Substring(pld, reportLength))
-                        ' Column in pixels is the field letter offset plus the square digit
-                        ' offset. For "JO31", J gives 402 and 3 gives 13, so the station sits at x
-                        ' = 415.
-                        FT8feld = CShort(mhz14 + mhz18)
-                        ' Row in pixels, with north at the top: 400 minus the latitude offset,
-                        ' shifted by 44.44 - 2.222. For "JO31", O gives 333 and 1 gives 2, so 400
-                        ' - 333 - 2 + 42.218 = 107.218, which becomes 107 in the Short.
-                        line = 400 - mhz17 - crr + 44.44 - 2.222
-                        GlobalVariables.Latit(GlobalVariables.j) = line
-                        GlobalVariables.Longit(GlobalVariables.j) = FT8feld
-                        GlobalVariables.Report(GlobalVariables.j) = report
-                        GlobalVariables.Grid(GlobalVariables.j) = grid
-                        GlobalVariables.j = GlobalVariables.j + 1
-                    ElseIf gridvar = 1 Then
-                        If report > GlobalVariables.Report(gridtest) Then
-                            GlobalVariables.Report(gridtest) = (report + GlobalVariables.Report(gridtest)) / 2
+                        If gridvar = 0 Then
+                            ' Column in pixels is the field letter offset plus the square digit
+                            ' offset. For "JO31", J gives 402 and 3 gives 13, so the station sits
+                            ' at x = 415.
+                            FT8feld = CShort(mhz14 + mhz18)
+                            ' Row in pixels, with north at the top: 400 minus the latitude
+                            ' offset, shifted by 44.44 - 2.222. For "JO31", O gives 333 and 1
+                            ' gives 2, so 400 - 333 - 2 + 42.218 = 107.218, which becomes 107 in
+                            ' the Short.
+                            line = 400 - mhz17 - crr + 44.44 - 2.222
+                            GlobalVariables.Latit(GlobalVariables.j) = line
+                            GlobalVariables.Longit(GlobalVariables.j) = FT8feld
+                            GlobalVariables.Report(GlobalVariables.j) = report
+                            GlobalVariables.Grid(GlobalVariables.j) = grid
+                            GlobalVariables.j = GlobalVariables.j + 1
+                        ElseIf gridvar = 1 Then
+                            If report > GlobalVariables.Report(gridtest) Then
+                                GlobalVariables.Report(gridtest) = (report + GlobalVariables.Report(gridtest)) / 2
+                            End If
                         End If
                     End If
                 End If
@@ -415,7 +419,7 @@ Partial Public Class Form1
 
         Label4.Text = "N"
 
-        For i = 1 To GlobalVariables.j
+        For i = 1 To GlobalVariables.j - 1
             pen = New Pen(Color.Red, 2)
             Dim rep As Single = GlobalVariables.Report(i)
 
@@ -455,7 +459,7 @@ Partial Public Class Form1
         rc.Height = 2
         gr.DrawEllipse(color4, rc)
 
-        Label1.Text = "Total Number of Plotted Grids: " & CStr(GlobalVariables.j)
+        Label1.Text = "Total Number of Plotted Grids: " & CStr(GlobalVariables.j - 1)
         Label10.Text = "The map displays the highest recorded S/N Ratio for each Grid"
         ' Right-aligns the label against x = 800.
         Label10.Location = New Point(800 - Label10.Width, 406)
@@ -470,6 +474,21 @@ Partial Public Class Form1
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Form4.Show()
+    End Sub
+
+    Private Sub YourStationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YourStationToolStripMenuItem.Click
+        Form2.Show()
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Each plot menu waits for a load of its kind, and Clear Map for a plot.
+        PlotMapToolStripMenuItem.Enabled = False
+        PlotFT8ToolStripMenuItem.Enabled = False
+        ClearMapToolStripMenuItem.Enabled = False
     End Sub
 
 

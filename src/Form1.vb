@@ -67,6 +67,9 @@ Partial Public Class Form1
             ' QSOCount starts at 1, so records are stored from index 1 upward.
             GlobalVariables.QSLCount = 0
             GlobalVariables.QSOCount = 1
+            ' The paths of an earlier log are dropped. A zero longitude ends a path's points.
+            Curves.reported = 0
+            Array.Clear(Curves.CurveLon, 0, Curves.CurveLon.Length)
             ' The file is read in full once just to size the progress display. Halving the line
             ' count and rounding gives TotalLines.
             TotalLines = IO.File.ReadAllLines(GlobalVariables.path).Length / 2
@@ -1242,6 +1245,8 @@ Partial Public Class Form1
             ' Keeps the label's right edge at x = 800 whatever the text's width.
             Label10.Location = New Point(800 - Label10.Width, 406)
             Label13.Text = GlobalVariables.path
+            ' By Mode reads the log named in the hidden Label2.
+            Label2.Text = GlobalVariables.path
             ' Plotting is enabled only after a load has run through.
             PlotMapToolStripMenuItem.Enabled = True
             PlotFT8ToolStripMenuItem.Enabled = False
