@@ -20,9 +20,11 @@ Partial Public Class Form1
                 rect1.Height = 1
                 ' A 1x1 ellipse drawn with a 3-pixel pen shows up as a small dot.
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
 
     End Sub
@@ -53,9 +55,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
 
     End Sub
@@ -73,9 +77,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -92,9 +98,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -111,9 +119,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -130,9 +140,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -149,9 +161,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -168,9 +182,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -187,9 +203,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
 
     End Sub
@@ -207,9 +225,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -226,9 +246,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
 
     End Sub
@@ -251,9 +273,11 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
         Next
-        Dim y As Integer
+        Dim y As Integer = GlobalVariables.QSLCount
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
     End Sub
 
@@ -298,7 +322,7 @@ Partial Public Class Form1
             If Len(StringX) > 0 AndAlso (ModeFound And (InStr(1, StringX, "LAT:", 1) > 0)) Then
                 ' The search starts at index 1 and covers h = length - 1 characters, which is the
                 ' rest of the line.
-                j = StringX.IndexOf("LAT:", 1, h)
+                j = StringX.IndexOf("LAT:", 1, h, StringComparison.OrdinalIgnoreCase)
                 j = j + 4
                 ' The field length has one or two digits. One digit is assumed when a ">" directly
                 ' follows the first digit. For example, in "LAT:6>45.123" cont becomes 6, j then
@@ -311,14 +335,13 @@ Partial Public Class Form1
                     cont = CInt(st)
                 End If
                 If StringX.substring(j + 1, 1) = ">" Then j = j + 2 Else j = j + 3 'LAT is in the first position, so we proced accordingly. "cont" now holds the length of the value for LAT, we can extract it
-                ' Assigning the string to a Single converts it using the current culture. The dot
-                ' is swapped for a comma, so the value only parses where the comma is the decimal
-                ' separator.
-                st = StringX.substring(j, cont) : st = st.Replace(".", ",") : osx = st
+                ' Assigning the string to a Single converts it using the current culture, so the dot
+                ' is swapped for that culture's decimal separator.
+                st = StringX.substring(j, cont) : st = st.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) : osx = st
 
                 ' The LNG field is parsed the same way as LAT, including the one- or two-digit
                 ' length rule.
-                j = StringX.IndexOf("LNG:", 1, h)
+                j = StringX.IndexOf("LNG:", 1, h, StringComparison.OrdinalIgnoreCase)
                 j = j + 4
                 If StringX.substring(j + 1, 1) = ">" Then
                     st = StringX.substring(j, 1) : cont = CInt(st)
@@ -326,13 +349,12 @@ Partial Public Class Form1
                     st = StringX.substring(j, 2) : cont = CInt(st)
                 End If
                 If StringX.substring(j + 1, 1) = ">" Then j = j + 2 Else j = j + 3
-                st = StringX.substring(j, cont) : st = st.Replace(".", ",") : slik = st
+                st = StringX.substring(j, cont) : st = st.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) : slik = st
                 ' Maps longitude to an X pixel. For example, 10 gives 399 - 22.33 = 376.67.
                 slik = 399 - (slik * 2.233)
                 ' Maps latitude to a Y pixel around 222. For example, 45 gives 222 - 99.9 = 122.1
-                ' and -30 gives 222 + 66.6 = 288.6. Only nonzero latitudes are mapped, so a
-                ' latitude of exactly 0 leaves Y at 0.
-                If osx > 0 Then osx = 222 - (osx * 2.22)
+                ' and -30 gives 222 + 66.6 = 288.6, and the equator gives 222.
+                If osx >= 0 Then osx = 222 - (osx * 2.22)
                 If osx < 0 Then osx = Abs(osx) : osx = 222 + (osx * 2.22)
                 ' Counts the contact as confirmed only when this exact tag text appears on the
                 ' same line, compared case-insensitively.
@@ -349,6 +371,8 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
+                g.Dispose()
+                brush1.Dispose()
             End If
             ' This runs once per line read, so the label shows running totals while the file is
             ' processed.

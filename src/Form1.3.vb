@@ -14,9 +14,9 @@ Partial Public Class Form1
             ' Example: a value of 50 gives 399 - 111.65 = 287.35.
             lat = 399 - (lat * 2.233)
 
-            ' Both branches work out to 222 - value * 2.22, so 10 gives 199.8 and -10 gives 244.2.
-            ' A value of exactly 0 matches neither branch and stays 0.
-            If longit > 0 Then
+            ' Both branches work out to 222 - value * 2.22, so 10 gives 199.8, 0 gives 222 and -10
+            ' gives 244.2.
+            If longit >= 0 Then
                 longit = 222 - (longit * 2.22)
             End If
             If longit < 0 Then
@@ -33,6 +33,8 @@ Partial Public Class Form1
             r.Width = 3
             r.Height = 3
             graph.DrawEllipse(myPen, r)
+            graph.Dispose()
+            myPen.Dispose()
 
         End If
     End Sub
@@ -60,6 +62,7 @@ Partial Public Class Form1
                 ' The hit test is an open window two pixels either side of the click, compared
                 ' against the already projected screen positions in Latit and Longit.
                 If GlobalVariables.Latit(n) < y + 2 And GlobalVariables.Latit(n) > y - 2 And GlobalVariables.Longit(n) < x + 2 And GlobalVariables.Longit(n) > x - 2 Then
+                    Ex = 0
                     For m As Integer = 1 To k
                         If Calls(m) = GlobalVariables.Callsign(n) Then
                             Ex = 1
@@ -72,9 +75,10 @@ Partial Public Class Form1
                         Calls(k) = GlobalVariables.Callsign(n)
                         Latitude(k) = GlobalVariables.LatCor(n)
                         Longitude(k) = GlobalVariables.LonCor(n)
-                        ' r holds the QSO index that the country, continent, zones and worked
+                        ' r holds the QSO index of the first station listed, whose distance and
+                        ' bearing are shown, and that the country, continent, zones and worked
                         ' bands below are taken from.
-                        r = n
+                        If k = 1 Then r = n
                     End If
 
                     ' k goes up on every hit, duplicates included, so k = 1 after the loop means
@@ -199,8 +203,8 @@ Partial Public Class Form1
         Dim a As Integer
         Dim b As Integer
         Dim StepWidth As Short
-        Dim ConfirmedCount As Integer
-        Dim Counter As Short
+        Dim ConfirmedCount As Integer = GlobalVariables.QSLCount
+        Dim Counter As Integer
 
         For a = 1 To GlobalVariables.QSOCount
 
@@ -268,6 +272,7 @@ Partial Public Class Form1
             r.Width = 1
             r.Height = 1
             graph.DrawEllipse(myPen, r)
+            myPen.Dispose()
 
             Counter += 1
 
@@ -278,6 +283,8 @@ Partial Public Class Form1
             r.Width = 1
             r.Height = 1
             graph.DrawEllipse(myPen, r)
+            graph.Dispose()
+            myPen.Dispose()
 
             Label1.Text = GlobalVariables.QSOCount
 
@@ -300,9 +307,9 @@ Partial Public Class Form1
         Label10.Text = ""
 
 
-        ' Paths are numbered from 0, and the loader keeps each path's band one row past it in
-        ' Curves.band.
-        For lat = 0 To Curves.reported
+        ' Paths are numbered from 0 to Curves.reported - 1, with each path's band in the same row
+        ' of Curves.band.
+        For lat = 0 To Curves.reported - 1
 
             ' This handler blocks the UI thread. Refreshing the label every 50 curves keeps the
             ' progress text visible without redrawing it on every pass.
@@ -322,6 +329,7 @@ Partial Public Class Form1
                 r.Width = 1
                 r.Height = 1
                 graph.DrawEllipse(myPen2, r)
+                myPen2.Dispose()
 
                 If Curves.CurveLon(lat, b) = 0 Then
                     Exit For
@@ -333,7 +341,7 @@ Partial Public Class Form1
 
             ' Unlisted bands keep DarkTurquoise. 80M and 10M use different colours here than in
             ' the slow plot, so change both routines together.
-            Select Case Curves.band(lat + 1)
+            Select Case Curves.band(lat)
 
                 Case "160M"
                     myPen2 = New Pen(Color.Red, 3)
@@ -384,6 +392,7 @@ Partial Public Class Form1
             r.Width = 1
             r.Height = 1
             graph.DrawEllipse(myPen2, r)
+            myPen2.Dispose()
 
         Next
 
@@ -396,6 +405,8 @@ Partial Public Class Form1
         r.Width = 2
         r.Height = 2
         graph.DrawEllipse(myPen3, r)
+        graph.Dispose()
+        myPen3.Dispose()
 
         Label10.Text = "Click on Locations for more info"
 

@@ -73,7 +73,7 @@ Partial Public Class Form1
         Dim bearingrad As Object
         Dim lathome As Double
         Dim longhome As Double
-        Dim ConfirmedQSO As Integer
+        Dim ConfirmedQSO As Integer = GlobalVariables.QSLCount
         Dim nr As Integer
 
         Label4.Text = "Y"
@@ -144,6 +144,7 @@ Partial Public Class Form1
             rc.Width = 1
             rc.Height = 1
             gr.DrawEllipse(p, rc)
+            p.Dispose()
         Next nr
         Dim color4 As Pen
         color4 = New Pen(Color.DarkTurquoise, 4)
@@ -153,6 +154,8 @@ Partial Public Class Form1
         rc.Width = 2
         rc.Height = 2
         gr.DrawEllipse(color4, rc)
+        gr.Dispose()
+        color4.Dispose()
 
         ClearMapToolStripMenuItem.Enabled = True
         Label1.Text = "Number of QSOs: " & CStr(GlobalVariables.QSOCount) & " - Number of Confirmed QSOs: " & CStr(ConfirmedQSO)
@@ -207,9 +210,8 @@ Partial Public Class Form1
                     Me.Label1.Refresh()
                 End If
                 Dim s1 As String = GlobalVariables.Lines(GlobalVariables.j)
-                ' The grid is the last four characters of each line. A line shorter than four
-                ' characters makes Substring throw here.
-                Dim grid As String = s1.Substring(Len(s1) - 4, 4)
+                ' The grid is the last four characters of each line, or the whole of a shorter line.
+                Dim grid As String = Strings.Right(s1, 4)
                 Dim gridvar As Integer
                 Dim gridtest As Integer
                 Dim reportLength As Integer
@@ -222,7 +224,7 @@ Partial Public Class Form1
                         Exit For
                     End If
                 Next
-                If Len(s1) > 0 Then
+                If Len(s1) > 3 Then
                     pld = Len(s1) - 4
                     mhz14 = -1
                     mhz17 = -1
@@ -395,7 +397,7 @@ Partial Public Class Form1
                             GlobalVariables.j = GlobalVariables.j + 1
                         ElseIf gridvar = 1 Then
                             If report > GlobalVariables.Report(gridtest) Then
-                                GlobalVariables.Report(gridtest) = (report + GlobalVariables.Report(gridtest)) / 2
+                                GlobalVariables.Report(gridtest) = report
                             End If
                         End If
                     End If
@@ -449,6 +451,7 @@ Partial Public Class Form1
             rc.X = GlobalVariables.Longit(i)
             rc.Y = GlobalVariables.Latit(i)
             gr.DrawEllipse(pen, rc)
+            pen.Dispose()
         Next
 
         Dim color4 As Pen
@@ -458,6 +461,8 @@ Partial Public Class Form1
         rc.Width = 2
         rc.Height = 2
         gr.DrawEllipse(color4, rc)
+        gr.Dispose()
+        color4.Dispose()
 
         Label1.Text = "Total Number of Plotted Grids: " & CStr(GlobalVariables.j - 1)
         Label10.Text = "The map displays the highest recorded S/N Ratio for each Grid"

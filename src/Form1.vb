@@ -93,10 +93,10 @@ Partial Public Class Form1
                 StrLen = Len(Temp) - 1
                 If Len(Temp) > 0 Then
                     If InStr(1, Temp, "GRIDSQUARE:", CompareMethod.Text) > 0 Then
-                        ' IndexOf is case-sensitive while InStr above is not, so the tag must be
-                        ' upper case. The search runs from index 1 for StrLen characters, which
-                        ' ends exactly at the end of the string.
-                        LatDeg = Temp.IndexOf("GRIDSQUARE:", 1, StrLen)
+                        ' Like InStr above, IndexOf ignores the letter case of the tag. The search
+                        ' runs from index 1 for StrLen characters, which ends exactly at the end
+                        ' of the string.
+                        LatDeg = Temp.IndexOf("GRIDSQUARE:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                         LatDeg = LatDeg + 13
                         ' The +13 skips "GRIDSQUARE:" (11 characters) plus a one-digit length and
                         ' ">". Only four characters are taken, so six-character locators are cut
@@ -238,12 +238,14 @@ Partial Public Class Form1
                         If GridSquareDegP1 < 0 Or GridSquareDegP2 < 0 Or GridSquareDegP3 < 0 Or GridSquareDegP4 < 0 Then
                             Longitude = 900
                             Latitude = 700
+                        Else
+                            ' Worked example for "JO01": P1 = 401.94 and P3 = 0, giving Longitude
+                            ' 402. P2 = 333.3 and P4 = 2.222, giving Latitude CInt(400 − 333.3 −
+                            ' 2.222 + 44.44 − 2.222) = CInt(106.696) = 107. CInt rounds both to
+                            ' whole pixels.
+                            Longitude = CInt(GridSquareDegP1 + GridSquareDegP3)
+                            Latitude = CInt((400 - GridSquareDegP2 - GridSquareDegP4) + 44.44 - 2.222)
                         End If
-                        ' Worked example for "JO01": P1 = 401.94 and P3 = 0, giving Longitude 402.
-                        ' P2 = 333.3 and P4 = 2.222, giving Latitude CInt(400 − 333.3 − 2.222 +
-                        ' 44.44 − 2.222) = CInt(106.696) = 107. CInt rounds both to whole pixels.
-                        Longitude = CInt(GridSquareDegP1 + GridSquareDegP3)
-                        Latitude = CInt((400 - GridSquareDegP2 - GridSquareDegP4) + 44.44 - 2.222)
 
                         GlobalVariables.Latit(GlobalVariables.QSOCount) = Latitude
                         GlobalVariables.Longit(GlobalVariables.QSOCount) = Longitude
@@ -252,9 +254,8 @@ Partial Public Class Form1
                             GlobalVariables.LatCor(GlobalVariables.QSOCount) = ((222 - Latitude)) / 2.22
                         End If
                         ' This gives the same value as the branch above. For example, Latitude 300
-                        ' gives −35.1°. A Latitude of exactly 200 matches neither branch and
-                        ' leaves the element as it was.
-                        If Latitude > 200 Then GlobalVariables.LatCor(GlobalVariables.QSOCount) = (-(-222 + Latitude)) / 2.22
+                        ' gives −35.1°, and exactly 200 gives 9.9°.
+                        If Latitude >= 200 Then GlobalVariables.LatCor(GlobalVariables.QSOCount) = (-(-222 + Latitude)) / 2.22
                         ' For example, Longitude 402 gives (399 − 402) / 2.233 ≈ −1.34. Field A
                         ' (pixel 0) gives about +178.7, so positive LonCor lies toward field A.
                         GlobalVariables.LonCor(GlobalVariables.QSOCount) = ((399 - Longitude)) / 2.233
@@ -263,7 +264,7 @@ Partial Public Class Form1
                     ElseIf InStr(1, Temp, "LAT:", CompareMethod.Text) > 0 And InStr(1, Temp, "GRIDSQUARE:", CompareMethod.Text) = 0 Then
                         ' This branch runs only when there is no GRIDSQUARE, so a locator wins
                         ' when both are present. LNG must be on the same line.
-                        LatDeg = Temp.IndexOf("LAT:", 1, StrLen)
+                        LatDeg = Temp.IndexOf("LAT:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                         LatDeg = LatDeg + 4
                         ' The field length has one or two digits. The character after the first
                         ' digit decides which. TempDegrees holds that length, not degrees.
@@ -280,12 +281,11 @@ Partial Public Class Form1
                             LatDeg = LatDeg + 3
                         End If
                         LatTemp = Temp.Substring(LatDeg, TempDegrees)
-                        ' Swapping "." for "," makes CSng parse the value only under a culture
-                        ' whose decimal separator is ",".
-                        LatTemp = LatTemp.Replace(".", ",")
+                        ' The "." is swapped for the culture's decimal separator, which CSng reads.
+                        LatTemp = LatTemp.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                         Latitude = (CSng(LatTemp))
                         GlobalVariables.LatCor(GlobalVariables.QSOCount) = Latitude
-                        LatDeg = Temp.IndexOf("LNG:", 1, StrLen)
+                        LatDeg = Temp.IndexOf("LNG:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                         LatDeg = LatDeg + 4
                         If Temp.Substring((LatDeg + 1), 1) = ">" Then
                             LatTemp = Temp.Substring(LatDeg, 1)
@@ -300,13 +300,14 @@ Partial Public Class Form1
                             LatDeg = LatDeg + 3
                         End If
                         LatTemp = Temp.Substring(LatDeg, TempDegrees)
-                        LatTemp = LatTemp.Replace(".", ",")
+                        LatTemp = LatTemp.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                         Longitude = CSng(LatTemp)
                         GlobalVariables.LonCor(GlobalVariables.QSOCount) = Longitude
                         ' Degrees to pixels. For example, LonCor 10 gives 399 − 22.33 = 376.67.
                         Longitude = 399 - ((Longitude) * 2.233)
-                        ' North maps above 222. For example, 51.5 gives 222 − 114.33 = 107.67.
-                        If Latitude > 0 Then
+                        ' North maps above 222. For example, 51.5 gives 222 − 114.33 = 107.67, and
+                        ' the equator gives 222.
+                        If Latitude >= 0 Then
                             Latitude = 222 - (Latitude * 2.22)
                         End If
                         ' South maps below 222. For example, −33.9 gives 222 + 75.26 = 297.26.
@@ -325,7 +326,7 @@ Partial Public Class Form1
                         End If
                         ' BAND and CALL are read without checking they exist, unlike CONT, CQZ,
                         ' ITUZ and DXCC. All of them expect a one-digit length before ">".
-                        BandPos = Temp.IndexOf("BAND:", 1, StrLen)
+                        BandPos = Temp.IndexOf("BAND:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                         BandPos = BandPos + 5
                         ' For example, "<BAND:3>20m": +5 lands on "3", +2 skips "3>" to reach
                         ' "20m".
@@ -336,7 +337,7 @@ Partial Public Class Form1
                         ' When CONT is absent, Cont at this index keeps whatever it held before.
                         ' The same applies to CQZ, ITUZ and DXCC.
                         If InStr(1, Temp, "CONT:", CompareMethod.Text) > 0 Then
-                            CONTPos = Temp.IndexOf("CONT:", 1, StrLen)
+                            CONTPos = Temp.IndexOf("CONT:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                             CONTPos = CONTPos + 5
                             CONTLenSTR = Temp.Substring(CONTPos, 1)
                             CONTLen = CInt(CONTLenSTR)
@@ -345,7 +346,7 @@ Partial Public Class Form1
                         End If
 
                         If InStr(1, Temp, "CQZ:", CompareMethod.Text) > 0 Then
-                            Dim CQZLen As Integer = Temp.IndexOf("CQZ:", 1, StrLen)
+                            Dim CQZLen As Integer = Temp.IndexOf("CQZ:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                             CQZLen = CQZLen + 4
                             Dim CQZSTR As String = Temp.Substring(CQZLen, 1)
 
@@ -354,7 +355,7 @@ Partial Public Class Form1
                             GlobalVariables.CQZ(GlobalVariables.QSOCount) = Temp.Substring(CQZLen, CQZLenstr)
                         End If
                         If InStr(1, Temp, "ITUZ:", CompareMethod.Text) > 0 Then
-                            Dim CQZLen As Integer = Temp.IndexOf("ITUZ:", 1, StrLen)
+                            Dim CQZLen As Integer = Temp.IndexOf("ITUZ:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                             CQZLen = CQZLen + 5
                             ' The length digit is skipped, not read. Two characters are always
                             ' taken, so the tag must be "<ITUZ:2>".
@@ -363,7 +364,7 @@ Partial Public Class Form1
                             GlobalVariables.ITUZ(GlobalVariables.QSOCount) = Temp.Substring(CQZLen, CQZLenstr)
                         End If
                         If InStr(1, Temp, "DXCC:", CompareMethod.Text) > 0 Then
-                            DXCCPos = Temp.IndexOf("DXCC:", 1, StrLen)
+                            DXCCPos = Temp.IndexOf("DXCC:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                             DXCCPos = DXCCPos + 5
                             DXCCLENSTR = Temp.Substring(DXCCPos, 1)
                             DXCCLEN = CInt(DXCCLENSTR)
@@ -1071,7 +1072,7 @@ Partial Public Class Form1
                         End If
 
 
-                        CallPos = Temp.IndexOf("CALL:", 1, StrLen)
+                        CallPos = Temp.IndexOf("CALL:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
                         CallPos = CallPos + 5
                         ' The length is a single digit, converted from the string implicitly.
                         ' Calls of ten or more characters do not fit this scheme.
@@ -1171,9 +1172,8 @@ Partial Public Class Form1
                                 TempIG = TempBearing / (PI / 180) + 180
                                 TempBearing = (TempIG) * (PI / 180)
 
-                                ' Same north/south pixel mapping as for LAT/LNG records. Latitude
-                                ' exactly 0 sets neither branch.
-                                If (LatTempR / (PI / 180)) > 0 Then
+                                ' Same north/south pixel mapping as for LAT/LNG records.
+                                If (LatTempR / (PI / 180)) >= 0 Then
                                     Latitude = 222 - ((LatTempR / (PI / 180)) * 2.22)
                                 End If
                                 If (LatTempR / (PI / 180)) < 0 Then
@@ -1214,14 +1214,13 @@ Partial Public Class Form1
                             ' The last point walked is kept as this path's endpoint.
                             Curves.Longit(Curves.reported) = Longitude
                             Curves.Latit(Curves.reported) = Latitude
-                            Curves.reported += 1
-                            ' The band is written under the already incremented index, one past
-                            ' the row that holds this path's points and endpoint.
                             Curves.band(Curves.reported) = GlobalVariables.band(GlobalVariables.QSOCount)
+                            Curves.reported += 1
                         End If
 
                         Dim GFX68 As Graphics
                         GFX68 = CreateGraphics()
+                        GFX68.Dispose()
                         Dim rc3 As New Rectangle
                         ' After a path is walked, Latitude and Longitude hold its last point, so
                         ' that point is what gets stored. Otherwise they still hold the contact's

@@ -2,7 +2,7 @@ Public Class PlotAdifTests
 
     ' Home 50 N 10 E; DL1ABC 20M at JO31, K1AB 40M at FN42 and VK2X 15M by LAT/LNG.
     Private ReadOnly Log() As String = {
-        "<CALL:6>DL1ABC <BAND:3>20M <GRIDSQUARE:4>JO31 <DXCC:2>81 <CONT:2>EU <CQZ:2>14 <ITUZ:2>28 <EOR>",
+        "<CALL:6>DL1ABC <BAND:3>20M <GRIDSQUARE:4>JO31 <DXCC:2>81 <CONT:2>EU <CQZ:2>14 <ITUZ:2>28 <QSL_RCVD:1>Y <EOR>",
         "<CALL:4>K1AB <BAND:3>40M <GRIDSQUARE:4>FN42 <DXCC:3>291 <EOR>",
         "<CALL:4>VK2X <BAND:3>15M <LAT:5>-33.9 <LNG:5>151.2 <DXCC:3>150 <EOR>"}
 
@@ -27,7 +27,7 @@ Public Class PlotAdifTests
                 AssertStation(Color.MediumPurple, main, 3)
                 ' Home: row 222 - 50 * 2.22 = 111, column 399 + 10 * 2.233 = 421.
                 AssertPixel(Color.DarkTurquoise, main, 421, 111)
-                Assert.Equal("Number of QSOs: 3 - Number of Confirmed QSOs: 0", Text(main, "Label1"))
+                Assert.Equal("Number of QSOs: 3 - Number of Confirmed QSOs: 1", Text(main, "Label1"))
                 Assert.True(Menu(main, "Clear Map").Enabled)
             End Sub)
     End Sub
@@ -73,6 +73,15 @@ Public Class PlotAdifTests
                 ClickMap(main, 10, 400)
                 Assert.Equal("No Stations selected!", Text(main, "Label1"))
                 Assert.Equal("", Text(main, "Label11"))
+
+                ' A station listed after a repeated callsign under the same click, at JO31 (415, 107).
+                LoadAdif(main,
+                    "<CALL:5>0A1AA <BAND:3>20M <GRIDSQUARE:4>JO31 <EOR>",
+                    "<CALL:5>0A1AA <BAND:3>40M <GRIDSQUARE:4>JO31 <EOR>",
+                    "<CALL:5>0A1AA <BAND:3>15M <GRIDSQUARE:4>JO31 <EOR>",
+                    "<CALL:5>0B1BB <BAND:3>20M <GRIDSQUARE:4>JO31 <EOR>")
+                ClickMap(main, 415, 107)
+                Assert.Contains(" 0B1BB ", Text(main, "Label1"))
             End Sub)
     End Sub
 
@@ -99,7 +108,7 @@ Public Class PlotAdifTests
         WithMainWindow(
             Sub(main)
                 LoadAdif(main,
-                    "<CALL:6>DL1ABC <BAND:3>20M <GRIDSQUARE:4>JO31 <EOR>",
+                    "<CALL:6>DL1ABC <BAND:3>20M <GRIDSQUARE:4>JO31 <QSL_RCVD:1>Y <EOR>",
                     "<CALL:4>K1AB <BAND:4>70CM <GRIDSQUARE:4>FN42 <EOR>",
                     "<CALL:5>JA1AB <BAND:2>2M <GRIDSQUARE:4>PM95 <EOR>")
 
@@ -110,7 +119,7 @@ Public Class PlotAdifTests
                 Menu(main, "Plot ADIF", "By Band", "70cm").PerformClick()
                 AssertStation(Color.Aqua, main, 2)
                 AssertStation(Color.Gray, main, 3)
-                Assert.Equal("Number of QSOs: 3 - Number of Confirmed QSOs: 0", Text(main, "Label1"))
+                Assert.Equal("Number of QSOs: 3 - Number of Confirmed QSOs: 1", Text(main, "Label1"))
             End Sub)
     End Sub
 
@@ -118,6 +127,7 @@ Public Class PlotAdifTests
     Public Sub ByMode_EachItemPlotsItsModesRecordsFromTheLoadedLog()
         WithMainWindow(
             Sub(main)
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                 ' Pixels: column 399 - LNG * 2.233, row 222 - LAT * 2.22.
                 LoadAdif(main,
                     "<CALL:5>0A1CW <BAND:3>20M <MODE:2>CW <LAT:4>40.0 <LNG:5>-20.0 <QSL_RCVD:1>Y <EOR>",
