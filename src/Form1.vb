@@ -20,37 +20,36 @@ Partial Public Class Form1
             MsgBox("No File Selected!")
         End If
         Dim Temp As String
-        Dim LatDeg As Integer
+        Dim FieldPos As Integer
         Dim LatTemp As String
-        Dim TempDegrees As Integer
+        Dim FieldLen As Integer
         Dim Latitude As Single
         Dim Longitude As Single
         Dim count As Integer
         Dim StrLen As Integer
         Dim TotalLines As Integer
         Dim rd As System.IO.StreamReader
-        Dim Timer1 As Stopwatch
-        Dim TempStr As Double
-        Dim LonDeg1stL As Double
+        Dim BearingX As Double
+        Dim PathLon As Double
         Dim GridSquareDegP1, GridSquareDegP2, GridSquareDegP3, GridSquareDegP4 As Object
         Dim GridSquare As String
         Dim BandPos As Integer
         Dim LenBand As Integer
         Dim LenBandStr As String
-        Dim LonDeg As Double
-        Dim TempStr2 As Double
+        Dim DeltaLon As Double
+        Dim BearingY As Double
         Dim CallPos As Integer
         Dim CallLen As Integer
         Dim TempBearing As Double
         Dim BearingDeg As Double
         Dim r As Double
-        Dim D1, Ddd As Object
-        Dim LatTempD As Integer
+        Dim TargetKm, StepKm As Object
+        Dim DistanceWalked As Integer
         Dim Radius As Object
-        Dim LatTempR, CentreOfC As Double
-        Dim LatTempD2, LonTempR2, DeltaLon As Double
-        Dim TempX, TempY As Double
-        Dim TempIG As Double
+        Dim LatTempR, PathLat As Double
+        Dim HomeLatRad, LonTempR2, DeltaLat As Double
+        Dim aCalc, cCalc As Double
+        Dim ForwardDeg As Double
         Dim CurvePoint As Integer
         Dim DXCCPos As Integer
         Dim DXCCLEN As Integer
@@ -73,9 +72,7 @@ Partial Public Class Form1
             ' The file is read in full once just to size the progress display. Halving the line
             ' count and rounding gives TotalLines.
             TotalLines = IO.File.ReadAllLines(GlobalVariables.path).Length / 2
-            Timer1 = New Stopwatch
             rd = New System.IO.StreamReader(GlobalVariables.path)
-            Timer1.Restart()
             Do Until rd.EndOfStream
                 ' The label is updated every 1000 records. Refresh is needed because this loop
                 ' blocks the UI thread and the label would not repaint otherwise.
@@ -96,12 +93,12 @@ Partial Public Class Form1
                         ' Like InStr above, IndexOf ignores the letter case of the tag. The search
                         ' runs from index 1 for StrLen characters, which ends exactly at the end
                         ' of the string.
-                        LatDeg = Temp.IndexOf("GRIDSQUARE:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
-                        LatDeg = LatDeg + 13
+                        FieldPos = Temp.IndexOf("GRIDSQUARE:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
+                        FieldPos = FieldPos + 13
                         ' The +13 skips "GRIDSQUARE:" (11 characters) plus a one-digit length and
                         ' ">". Only four characters are taken, so six-character locators are cut
                         ' to four.
-                        GridSquare = Temp.Substring(LatDeg, 4)
+                        GridSquare = Temp.Substring(FieldPos, 4)
                         GridSquareDegP1 = "-1"
                         GridSquareDegP2 = "-1"
                         GridSquareDegP3 = "-1"
@@ -264,42 +261,42 @@ Partial Public Class Form1
                     ElseIf InStr(1, Temp, "LAT:", CompareMethod.Text) > 0 And InStr(1, Temp, "GRIDSQUARE:", CompareMethod.Text) = 0 Then
                         ' This branch runs only when there is no GRIDSQUARE, so a locator wins
                         ' when both are present. LNG must be on the same line.
-                        LatDeg = Temp.IndexOf("LAT:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
-                        LatDeg = LatDeg + 4
+                        FieldPos = Temp.IndexOf("LAT:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
+                        FieldPos = FieldPos + 4
                         ' The field length has one or two digits. The character after the first
-                        ' digit decides which. TempDegrees holds that length, not degrees.
-                        If Temp.Substring((LatDeg + 1), 1) = ">" Then
-                            LatTemp = Temp.Substring(LatDeg, 1)
-                            TempDegrees = CInt(CSng(LatTemp))
+                        ' digit decides which.
+                        If Temp.Substring((FieldPos + 1), 1) = ">" Then
+                            LatTemp = Temp.Substring(FieldPos, 1)
+                            FieldLen = CInt(LatTemp)
                         Else
-                            LatTemp = Temp.Substring(LatDeg, 2)
-                            TempDegrees = CInt(CSng(LatTemp))
+                            LatTemp = Temp.Substring(FieldPos, 2)
+                            FieldLen = CInt(LatTemp)
                         End If
-                        If Temp.Substring((LatDeg + 1), 1) = ">" Then
-                            LatDeg = LatDeg + 2
+                        If Temp.Substring((FieldPos + 1), 1) = ">" Then
+                            FieldPos = FieldPos + 2
                         Else
-                            LatDeg = LatDeg + 3
+                            FieldPos = FieldPos + 3
                         End If
-                        LatTemp = Temp.Substring(LatDeg, TempDegrees)
+                        LatTemp = Temp.Substring(FieldPos, FieldLen)
                         ' The "." is swapped for the culture's decimal separator, which CSng reads.
                         LatTemp = LatTemp.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                         Latitude = (CSng(LatTemp))
                         GlobalVariables.LatCor(GlobalVariables.QSOCount) = Latitude
-                        LatDeg = Temp.IndexOf("LNG:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
-                        LatDeg = LatDeg + 4
-                        If Temp.Substring((LatDeg + 1), 1) = ">" Then
-                            LatTemp = Temp.Substring(LatDeg, 1)
-                            TempDegrees = CInt(CSng(LatTemp))
+                        FieldPos = Temp.IndexOf("LNG:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
+                        FieldPos = FieldPos + 4
+                        If Temp.Substring((FieldPos + 1), 1) = ">" Then
+                            LatTemp = Temp.Substring(FieldPos, 1)
+                            FieldLen = CInt(LatTemp)
                         Else
-                            LatTemp = Temp.Substring(LatDeg, 2)
-                            TempDegrees = CInt(CSng(LatTemp))
+                            LatTemp = Temp.Substring(FieldPos, 2)
+                            FieldLen = CInt(LatTemp)
                         End If
-                        If Temp.Substring((LatDeg + 1), 1) = ">" Then
-                            LatDeg = LatDeg + 2
+                        If Temp.Substring((FieldPos + 1), 1) = ">" Then
+                            FieldPos = FieldPos + 2
                         Else
-                            LatDeg = LatDeg + 3
+                            FieldPos = FieldPos + 3
                         End If
-                        LatTemp = Temp.Substring(LatDeg, TempDegrees)
+                        LatTemp = Temp.Substring(FieldPos, FieldLen)
                         LatTemp = LatTemp.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                         Longitude = CSng(LatTemp)
                         GlobalVariables.LonCor(GlobalVariables.QSOCount) = Longitude
@@ -346,22 +343,22 @@ Partial Public Class Form1
                         End If
 
                         If InStr(1, Temp, "CQZ:", CompareMethod.Text) > 0 Then
-                            Dim CQZLen As Integer = Temp.IndexOf("CQZ:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
-                            CQZLen = CQZLen + 4
-                            Dim CQZSTR As String = Temp.Substring(CQZLen, 1)
+                            Dim CQZPos As Integer = Temp.IndexOf("CQZ:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
+                            CQZPos = CQZPos + 4
+                            Dim CQZLenSTR As String = Temp.Substring(CQZPos, 1)
 
-                            Dim CQZLenstr As Integer = CInt(CQZSTR)
-                            CQZLen = CQZLen + 2
-                            GlobalVariables.CQZ(GlobalVariables.QSOCount) = Temp.Substring(CQZLen, CQZLenstr)
+                            Dim CQZLen As Integer = CInt(CQZLenSTR)
+                            CQZPos = CQZPos + 2
+                            GlobalVariables.CQZ(GlobalVariables.QSOCount) = Temp.Substring(CQZPos, CQZLen)
                         End If
                         If InStr(1, Temp, "ITUZ:", CompareMethod.Text) > 0 Then
-                            Dim CQZLen As Integer = Temp.IndexOf("ITUZ:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
-                            CQZLen = CQZLen + 5
+                            Dim ITUZPos As Integer = Temp.IndexOf("ITUZ:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
+                            ITUZPos = ITUZPos + 5
                             ' The length digit is skipped, not read. Two characters are always
                             ' taken, so the tag must be "<ITUZ:2>".
-                            Dim CQZLenstr As Integer = 2
-                            CQZLen = CQZLen + 2
-                            GlobalVariables.ITUZ(GlobalVariables.QSOCount) = Temp.Substring(CQZLen, CQZLenstr)
+                            Dim ITUZLen As Integer = 2
+                            ITUZPos = ITUZPos + 2
+                            GlobalVariables.ITUZ(GlobalVariables.QSOCount) = Temp.Substring(ITUZPos, ITUZLen)
                         End If
                         If InStr(1, Temp, "DXCC:", CompareMethod.Text) > 0 Then
                             DXCCPos = Temp.IndexOf("DXCC:", 1, StrLen, StringComparison.OrdinalIgnoreCase)
@@ -1087,36 +1084,35 @@ Partial Public Class Form1
                         ' LatCor and LonCor are in degrees, in the same convention as HomeLatCor
                         ' and HomeLongCor.
                         LatTempR = GlobalVariables.LatCor(GlobalVariables.QSOCount) * PI / 180
-                        LatTempD2 = GlobalVariables.HomeLatCor * PI / 180
+                        HomeLatRad = GlobalVariables.HomeLatCor * PI / 180
 
-                        ' The haversine's first term uses this latitude difference.
-                        DeltaLon = (GlobalVariables.HomeLatCor - GlobalVariables.LatCor(GlobalVariables.QSOCount)) * PI / 180
+                        DeltaLat = (GlobalVariables.HomeLatCor - GlobalVariables.LatCor(GlobalVariables.QSOCount)) * PI / 180
 
                         ' The sign is irrelevant here, because it is only used squared.
-                        LonDeg = (-(GlobalVariables.HomeLongCor - GlobalVariables.LonCor(GlobalVariables.QSOCount))) * PI / 180
+                        DeltaLon = (-(GlobalVariables.HomeLongCor - GlobalVariables.LonCor(GlobalVariables.QSOCount))) * PI / 180
 
 
                         ' Haversine: a = sin²(Δφ/2) + cosφ1·cosφ2·sin²(Δλ/2).
-                        TempX = Sin(DeltaLon / 2) * Sin(DeltaLon / 2) + _
-                        Cos(LatTempR) * Cos(LatTempD2) * Sin(LonDeg / 2) * Sin(LonDeg / 2)
+                        aCalc = Sin(DeltaLat / 2) * Sin(DeltaLat / 2) + _
+                        Cos(LatTempR) * Cos(HomeLatRad) * Sin(DeltaLon / 2) * Sin(DeltaLon / 2)
                         ' c = 2·atan2(√a, √(1 − a)) is the central angle. Atan2 keeps it stable
                         ' near 0 and near antipodes.
-                        TempY = 2 * Atan2(Sqrt(TempX), Sqrt(1 - TempX))
+                        cCalc = 2 * Atan2(Sqrt(aCalc), Sqrt(1 - aCalc))
 
                         ' The distance is in km, because Radius is 6371.
-                        GlobalVariables.d(GlobalVariables.QSOCount) = Radius * TempY
+                        GlobalVariables.d(GlobalVariables.QSOCount) = Radius * cCalc
 
                         '-----------------Bearing Calculation---------------------
 
-                        TempStr = Sin(((-GlobalVariables.LonCor(GlobalVariables.QSOCount) * PI / 180) + GlobalVariables.HomeLongCor * PI / 180)) * Cos(GlobalVariables.LatCor(GlobalVariables.QSOCount) * PI / 180)
-                        TempStr2 = Cos(GlobalVariables.HomeLatCor * PI / 180) * Sin(GlobalVariables.LatCor(GlobalVariables.QSOCount) * PI / 180) - Sin(GlobalVariables.HomeLatCor * PI / 180) _
+                        BearingX = Sin(((-GlobalVariables.LonCor(GlobalVariables.QSOCount) * PI / 180) + GlobalVariables.HomeLongCor * PI / 180)) * Cos(GlobalVariables.LatCor(GlobalVariables.QSOCount) * PI / 180)
+                        BearingY = Cos(GlobalVariables.HomeLatCor * PI / 180) * Sin(GlobalVariables.LatCor(GlobalVariables.QSOCount) * PI / 180) - Sin(GlobalVariables.HomeLatCor * PI / 180) _
                         * Cos(GlobalVariables.LatCor(GlobalVariables.QSOCount) * PI / 180) * Cos((-GlobalVariables.LonCor(GlobalVariables.QSOCount) * PI / 180) + GlobalVariables.HomeLongCor * PI / 180)
 
                         ' Initial great-circle bearing from home to the contact:
                         ' atan2(sinΔλ·cosφ2, cosφ1·sinφ2 − sinφ1·cosφ2·cosΔλ). Here Δλ is
                         ' HomeLongCor − LonCor, which equals the contact minus home in the
                         ' negated-longitude convention used by the path walk.
-                        TempBearing = Atan2(TempStr, TempStr2)
+                        TempBearing = Atan2(BearingX, BearingY)
                         BearingDeg = (TempBearing) / (PI / 180)
                         ' Folds (−180, 180] into [0, 360). For example, −45 becomes 315.
                         If BearingDeg < 0 Then
@@ -1125,19 +1121,18 @@ Partial Public Class Form1
                         GlobalVariables.bearing(GlobalVariables.QSOCount) = BearingDeg
                         '-----------------Path Calculation------------------------
 
-                        CentreOfC = (GlobalVariables.HomeLatCor * PI / 180)
+                        PathLat = (GlobalVariables.HomeLatCor * PI / 180)
                         ' The path is walked in negated longitude, which is why 399 + degrees ×
                         ' 2.233 below lands on the same pixel as 399 − LonCor × 2.233 used for the
                         ' contact points. For example, home LonCor 10 starts the walk at −10°,
                         ' which maps to pixel 376.67 either way.
-                        LonDeg1stL = (-GlobalVariables.HomeLongCor * PI / 180)
+                        PathLon = (-GlobalVariables.HomeLongCor * PI / 180)
 
-                        ' LatTempD accumulates the distance walked so far, in km.
-                        LatTempD = 0
+                        ' The distance walked is counted in km.
+                        DistanceWalked = 0
 
                         r = BearingDeg * (PI / 180)
-                        ' D1 is the target distance the walk approaches.
-                        D1 = GlobalVariables.d(GlobalVariables.QSOCount) 'Distance
+                        TargetKm = GlobalVariables.d(GlobalVariables.QSOCount)
 
                         count = 0
                         ' The scan starts at index 0 and stops at the first earlier record with
@@ -1153,24 +1148,24 @@ Partial Public Class Form1
                             ' great-circle distance (about 20,000 km at most). The check at the
                             ' end of the loop is what normally stops it.
                             For CurvePoint = 1 To 1000
-                                LatTempD = LatTempD + Ddd
-                                Ddd = 100
-                                ' Destination-point formula: move 100 km from (CentreOfC,
-                                ' LonDeg1stL) along bearing r. The angular step is 100 / 6371 ≈
+                                DistanceWalked = DistanceWalked + StepKm
+                                StepKm = 100
+                                ' Destination-point formula: move 100 km from (PathLat,
+                                ' PathLon) along bearing r. The angular step is 100 / 6371 ≈
                                 ' 0.0157 rad.
-                                LatTempR = Asin(Sin(CentreOfC) * Cos((Ddd) / Radius) + Cos(CentreOfC) * Sin((Ddd) / Radius) * Cos(r))
-                                LonTempR2 = LonDeg1stL + Atan2(Sin(r) * Sin((Ddd) / Radius) * Cos(CentreOfC), Cos((Ddd) / Radius) - Sin(CentreOfC) * Sin(LatTempR))
-                                TempStr = Sin(LonDeg1stL - LonTempR2) * Cos(CentreOfC)
-                                TempStr2 = Cos(LatTempR) * Sin(CentreOfC) - Sin(LatTempR) * Cos(CentreOfC) * Cos(LonDeg1stL - LonTempR2)
+                                LatTempR = Asin(Sin(PathLat) * Cos((StepKm) / Radius) + Cos(PathLat) * Sin((StepKm) / Radius) * Cos(r))
+                                LonTempR2 = PathLon + Atan2(Sin(r) * Sin((StepKm) / Radius) * Cos(PathLat), Cos((StepKm) / Radius) - Sin(PathLat) * Sin(LatTempR))
+                                BearingX = Sin(PathLon - LonTempR2) * Cos(PathLat)
+                                BearingY = Cos(LatTempR) * Sin(PathLat) - Sin(LatTempR) * Cos(PathLat) * Cos(PathLon - LonTempR2)
                                 ' This is the bearing from the new point back to the previous one.
                                 ' Adding 180° below turns it into the forward bearing at the new
                                 ' point.
-                                TempBearing = Atan2(TempStr, TempStr2)
+                                TempBearing = Atan2(BearingX, BearingY)
 
                                 ' For example, a back bearing of −90° gives a forward bearing of
                                 ' 90°.
-                                TempIG = TempBearing / (PI / 180) + 180
-                                TempBearing = (TempIG) * (PI / 180)
+                                ForwardDeg = TempBearing / (PI / 180) + 180
+                                TempBearing = (ForwardDeg) * (PI / 180)
 
                                 ' Same north/south pixel mapping as for LAT/LNG records.
                                 If (LatTempR / (PI / 180)) >= 0 Then
@@ -1202,14 +1197,14 @@ Partial Public Class Form1
                                 ' Each step restarts from the point just reached, using the
                                 ' forward bearing recomputed there. This keeps the chain of 100 km
                                 ' steps on the great circle rather than on a constant heading.
-                                CentreOfC = LatTempR
-                                LonDeg1stL = LonTempR2
+                                PathLat = LatTempR
+                                PathLon = LonTempR2
                                 r = TempBearing
 
-                                ' The walk stops once the distance covered passes D1 minus two
+                                ' The walk stops once the distance covered passes TargetKm minus two
                                 ' steps. A contact closer than 200 km therefore gets a single
                                 ' point.
-                                If LatTempD > D1 - 2 * Ddd Then Exit For
+                                If DistanceWalked > TargetKm - 2 * StepKm Then Exit For
                             Next
                             ' The last point walked is kept as this path's endpoint.
                             Curves.Longit(Curves.reported) = Longitude
@@ -1218,10 +1213,6 @@ Partial Public Class Form1
                             Curves.reported += 1
                         End If
 
-                        Dim GFX68 As Graphics
-                        GFX68 = CreateGraphics()
-                        GFX68.Dispose()
-                        Dim rc3 As New Rectangle
                         ' After a path is walked, Latitude and Longitude hold its last point, so
                         ' that point is what gets stored. Otherwise they still hold the contact's
                         ' own pixel position. For LAT/LNG records this is the only place Latit and
@@ -1237,9 +1228,8 @@ Partial Public Class Form1
             ' number of records stored, which is also the highest index used. It is 0 when nothing
             ' was stored.
             GlobalVariables.QSOCount = GlobalVariables.QSOCount - 1
-            Timer1.Stop()
             rd.Close()
-            Label1.Text = "Number of QSOs: " & CStr(GlobalVariables.QSOCount) & " - Confirmed QSOs: " & CStr(GlobalVariables.QSLCount)
+            Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Confirmed QSOs: " & GlobalVariables.QSLCount
             Label10.Text = "Upload Completed!"
             ' Keeps the label's right edge at x = 800 whatever the text's width.
             Label10.Location = New Point(800 - Label10.Width, 406)
