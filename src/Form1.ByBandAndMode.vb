@@ -24,8 +24,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
 
     End Sub
 
@@ -59,8 +58,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
 
     End Sub
 
@@ -81,8 +79,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem5.Click
@@ -102,8 +99,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     Private Sub ToolStripMenuItem6_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem6.Click
@@ -123,8 +119,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem7.Click
@@ -144,8 +139,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     Private Sub MToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem.Click
@@ -165,8 +159,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     Private Sub MToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem1.Click
@@ -186,8 +179,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     Private Sub MToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem2.Click
@@ -207,8 +199,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
 
     End Sub
 
@@ -229,8 +220,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     Private Sub MToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles MToolStripMenuItem4.Click
@@ -250,8 +240,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
 
     End Sub
 
@@ -277,8 +266,7 @@ Partial Public Class Form1
                 brush1.Dispose()
             End If
         Next
-        Dim y As Integer = GlobalVariables.QSLCount
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & y
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
 
     ''' <summary>
@@ -292,9 +280,9 @@ Partial Public Class Form1
         Dim cont As Integer
         Dim confirmed As Integer = 0
         Dim st As String
-        Dim slik As Single
+        Dim lon As Single
         Dim h As Integer
-        Dim osx As Single
+        Dim lat As Single
         Dim fs As Object
         Dim a As Object
         Dim FileName As Object
@@ -312,14 +300,13 @@ Partial Public Class Form1
             h = Len(StringX) - 1
             ' Digital is any mode that is none of CW, SSB, AM and FM.
             If sender Is DigitalToolStripMenuItem Then
-                ModeFound = InStr(1, StringX, "MODE:", 1) > 0 And InStr(1, StringX, ">CW", 1) = 0 And InStr(1, StringX, ">SSB", 1) = 0 And InStr(1, StringX, ">AM", 1) = 0 And InStr(1, StringX, ">FM", 1) = 0
+                ModeFound = InStr(1, StringX, "MODE:", CompareMethod.Text) > 0 And InStr(1, StringX, ">CW", CompareMethod.Text) = 0 And InStr(1, StringX, ">SSB", CompareMethod.Text) = 0 And InStr(1, StringX, ">AM", CompareMethod.Text) = 0 And InStr(1, StringX, ">FM", CompareMethod.Text) = 0
             Else
-                ModeFound = InStr(1, StringX, ">" & sender.Text, 1) > 0
+                ModeFound = InStr(1, StringX, ">" & sender.Text, CompareMethod.Text) > 0
             End If
-            ' InStr with compare mode 1 is a text comparison, so the mode and "LAT:" match in any
-            ' letter case. Lines lacking either are skipped, but the label below is still
-            ' refreshed.
-            If Len(StringX) > 0 AndAlso (ModeFound And (InStr(1, StringX, "LAT:", 1) > 0)) Then
+            ' With CompareMethod.Text, the mode and "LAT:" match in any letter case. Lines lacking
+            ' either are skipped, but the label below is still refreshed.
+            If Len(StringX) > 0 AndAlso (ModeFound And (InStr(1, StringX, "LAT:", CompareMethod.Text) > 0)) Then
                 ' The search starts at index 1 and covers h = length - 1 characters, which is the
                 ' rest of the line.
                 j = StringX.IndexOf("LAT:", 1, h, StringComparison.OrdinalIgnoreCase)
@@ -337,7 +324,7 @@ Partial Public Class Form1
                 If StringX.substring(j + 1, 1) = ">" Then j = j + 2 Else j = j + 3 'LAT is in the first position, so we proced accordingly. "cont" now holds the length of the value for LAT, we can extract it
                 ' Assigning the string to a Single converts it using the current culture, so the dot
                 ' is swapped for that culture's decimal separator.
-                st = StringX.substring(j, cont) : st = st.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) : osx = st
+                st = StringX.substring(j, cont) : st = st.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) : lat = st
 
                 ' The LNG field is parsed the same way as LAT, including the one- or two-digit
                 ' length rule.
@@ -349,16 +336,16 @@ Partial Public Class Form1
                     st = StringX.substring(j, 2) : cont = CInt(st)
                 End If
                 If StringX.substring(j + 1, 1) = ">" Then j = j + 2 Else j = j + 3
-                st = StringX.substring(j, cont) : st = st.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) : slik = st
+                st = StringX.substring(j, cont) : st = st.Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) : lon = st
                 ' Maps longitude to an X pixel. For example, 10 gives 399 - 22.33 = 376.67.
-                slik = 399 - (slik * 2.233)
+                lon = 399 - (lon * 2.233)
                 ' Maps latitude to a Y pixel around 222. For example, 45 gives 222 - 99.9 = 122.1
                 ' and -30 gives 222 + 66.6 = 288.6, and the equator gives 222.
-                If osx >= 0 Then osx = 222 - (osx * 2.22)
-                If osx < 0 Then osx = Abs(osx) : osx = 222 + (osx * 2.22)
+                If lat >= 0 Then lat = 222 - (lat * 2.22)
+                If lat < 0 Then lat = Abs(lat) : lat = 222 + (lat * 2.22)
                 ' Counts the contact as confirmed only when this exact tag text appears on the
                 ' same line, compared case-insensitively.
-                If InStr(1, StringX, "<QSL_RCVD:1>Y", 1) > 0 Then confirmed = confirmed + 1
+                If InStr(1, StringX, "<QSL_RCVD:1>Y", CompareMethod.Text) > 0 Then confirmed = confirmed + 1
                 i = i + 1
                 Dim g As Graphics
                 Dim brush1 As New Pen(ModeColor, 3)
@@ -366,8 +353,8 @@ Partial Public Class Form1
                 Dim rect1 As Rectangle
                 ' Assigning a Single to an Integer field rounds to the nearest whole pixel, with
                 ' halves going to the even number.
-                rect1.X = slik
-                rect1.Y = osx
+                rect1.X = lon
+                rect1.Y = lat
                 rect1.Width = 1
                 rect1.Height = 1
                 g.DrawEllipse(brush1, rect1)
