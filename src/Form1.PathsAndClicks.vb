@@ -8,28 +8,28 @@ Partial Public Class Form1
             Form2.Show()
         Else
 
-            Dim lat As Single = Label5.Text
-            Dim longit As Single = Label4.Text
+            Dim longit As Single = Label5.Text
+            Dim lat As Single = Label4.Text
 
             ' Example: a value of 50 gives 399 - 111.65 = 287.35.
-            lat = 399 - (lat * 2.233)
+            longit = 399 - (longit * 2.233)
 
             ' Both branches work out to 222 - value * 2.22, so 10 gives 199.8, 0 gives 222 and -10
             ' gives 244.2.
-            If longit >= 0 Then
-                longit = 222 - (longit * 2.22)
+            If lat >= 0 Then
+                lat = 222 - (lat * 2.22)
             End If
-            If longit < 0 Then
-                longit = Math.Abs(longit)
-                longit = 222 + (longit * 2.22)
+            If lat < 0 Then
+                lat = Math.Abs(lat)
+                lat = 222 + (lat * 2.22)
             End If
 
             Dim myPen As New Pen(Color.Gold, 5)
             Dim graph As Graphics = Me.CreateGraphics()
             Dim r As New Rectangle
 
-            r.X = lat
-            r.Y = longit
+            r.X = longit
+            r.Y = lat
             r.Width = 3
             r.Height = 3
             graph.DrawEllipse(myPen, r)
@@ -99,8 +99,7 @@ Partial Public Class Form1
 
             If Not k = 1 Then
 
-                ' R_E is the earth radius in km here, but it is reused as the loop counter further
-                ' down, so d has to be worked out before that loop.
+                ' R_E is the earth radius in km.
                 Dim R_E As Object = 6371
                 Dim LatRad As Double = Latitude(1) * Math.PI / 180
                 Dim LatHomeRad As Double = GlobalVariables.HomeLatCor * Math.PI / 180
@@ -135,49 +134,47 @@ Partial Public Class Form1
                     Bearing = 360 + Bearing
                 End If
 
-                Dim LongDist As Int16 = Math.Acos(Math.Abs(Math.Sin(GlobalVariables.HomeLatCor * (Math.PI / 180)) * Math.Cos(Bearing * (Math.PI / 180)))) / (Math.PI / 180)
-
 
                 ' Every QSO with the same DXCC number as r is scanned. Each band string is set at
                 ' most once, so the list has no repeats and always follows this fixed band order.
-                For R_E = 1 To GlobalVariables.QSOCount
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "160M" Then
+                For n = 1 To GlobalVariables.QSOCount
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "160M" Then
                         BandName1 = "160M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "80M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "80M" Then
                         BandName2 = "80M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "40M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "40M" Then
                         BandName3 = "40M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "30M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "30M" Then
                         BandName4 = "30M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "20M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "20M" Then
                         BandName5 = "20M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "17M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "17M" Then
                         BandName6 = "17M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "15M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "15M" Then
                         BandName7 = "15M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "12M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "12M" Then
                         BandName8 = "12M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "10M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "10M" Then
                         BandName9 = "10M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "6M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "6M" Then
                         BandName10 = "6M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "2M" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "2M" Then
                         BandName11 = "2M "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "70CM" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "70CM" Then
                         BandName12 = "70CM "
                     End If
-                    If GlobalVariables.DXCCnum(R_E) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(R_E) = "13CM" Then
+                    If GlobalVariables.DXCCnum(n) = GlobalVariables.DXCCnum(r) And GlobalVariables.band(n) = "13CM" Then
                         BandName13 = "13CM "
                     End If
                 Next
@@ -203,13 +200,11 @@ Partial Public Class Form1
         Dim a As Integer
         Dim b As Integer
         Dim StepWidth As Short
-        Dim ConfirmedCount As Integer = GlobalVariables.QSLCount
         Dim Counter As Integer
 
         For a = 1 To GlobalVariables.QSOCount
 
             For b = 1 To 10000
-                b = b
             Next
 
             Dim myPen As Pen
@@ -290,7 +285,7 @@ Partial Public Class Form1
 
         Next
 
-        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & ConfirmedCount
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
 
     End Sub
 
@@ -300,7 +295,7 @@ Partial Public Class Form1
         Dim graph As Graphics = Me.CreateGraphics()
         Dim myPen2 As Pen
         Dim r As New Rectangle
-        Dim lat As Integer
+        Dim curve As Integer
 
         ' Marks the map as plotted so that mouse clicks start reporting stations.
         Label4.Text = "Y"
@@ -309,12 +304,12 @@ Partial Public Class Form1
 
         ' Paths are numbered from 0 to Curves.reported - 1, with each path's band in the same row
         ' of Curves.band.
-        For lat = 0 To Curves.reported - 1
+        For curve = 0 To Curves.reported - 1
 
             ' This handler blocks the UI thread. Refreshing the label every 50 curves keeps the
             ' progress text visible without redrawing it on every pass.
-            Label1.Text = "Plotting Progress: " & CInt((lat / Curves.reported) * 100) & "%"
-            If lat Mod 50 = 0 Then
+            Label1.Text = "Plotting Progress: " & CInt((curve / Curves.reported) * 100) & "%"
+            If curve Mod 50 = 0 Then
                 Label1.Refresh()
             End If
 
@@ -324,14 +319,14 @@ Partial Public Class Form1
 
                 myPen2 = New Pen(Color.WhiteSmoke, 0.1)
 
-                r.X = Curves.CurveLon(lat, b)
-                r.Y = Curves.CurveLat(lat, b)
+                r.X = Curves.CurveLon(curve, b)
+                r.Y = Curves.CurveLat(curve, b)
                 r.Width = 1
                 r.Height = 1
                 graph.DrawEllipse(myPen2, r)
                 myPen2.Dispose()
 
-                If Curves.CurveLon(lat, b) = 0 Then
+                If Curves.CurveLon(curve, b) = 0 Then
                     Exit For
                 End If
 
@@ -341,7 +336,7 @@ Partial Public Class Form1
 
             ' Unlisted bands keep DarkTurquoise. 80M and 10M use different colours here than in
             ' the slow plot, so change both routines together.
-            Select Case Curves.band(lat)
+            Select Case Curves.band(curve)
 
                 Case "160M"
                     myPen2 = New Pen(Color.Red, 3)
@@ -387,8 +382,8 @@ Partial Public Class Form1
 
             End Select
 
-            r.X = Curves.Longit(lat)
-            r.Y = Curves.Latit(lat)
+            r.X = Curves.Longit(curve)
+            r.Y = Curves.Latit(curve)
             r.Width = 1
             r.Height = 1
             graph.DrawEllipse(myPen2, r)
