@@ -31,12 +31,11 @@ Partial Public Class Form1
         Public Shared DXCCname(1000000) As String
         Public Shared bearing(1000000) As Single
         Public Shared d(1000000) As Single
-        Public Shared DXCCTable(7000, 7000)
         Public Shared DXCCnum(1000000) As String
         Public Shared Report(10000000) As Single
         Public Shared Grid(10000000) As String
         Public Shared Lines(10000000) As String
-        Public Shared j As Integer
+        Public Shared NextGrid As Integer
 
 
     End Class
@@ -73,7 +72,6 @@ Partial Public Class Form1
         Dim bearingrad As Object
         Dim lathome As Double
         Dim longhome As Double
-        Dim ConfirmedQSO As Integer = GlobalVariables.QSLCount
         Dim nr As Integer
 
         Label4.Text = "Y"
@@ -158,7 +156,7 @@ Partial Public Class Form1
         color4.Dispose()
 
         ClearMapToolStripMenuItem.Enabled = True
-        Label1.Text = "Number of QSOs: " & CStr(GlobalVariables.QSOCount) & " - Number of Confirmed QSOs: " & CStr(ConfirmedQSO)
+        Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
     End Sub
     Private Sub AllQSOsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllQSOsToolStripMenuItem.Click
     End Sub
@@ -188,20 +186,18 @@ Partial Public Class Form1
             Dim line As Short
             Dim pld, numlines As Integer
             Label4.Text = "N"
-            ' Slot 0 is never used, and after loading j is one past the last stored grid. Only
-            ' distinct four-character grids are stored, at most 18 × 18 × 10 × 10 = 32,400, which
-            ' keeps j far inside the array bounds.
-            GlobalVariables.j = 1
+            ' Slot 0 is never used, and after loading NextGrid is one past the last stored grid.
+            ' Only distinct four-character grids are stored, at most 18 × 18 × 10 × 10 = 32,400,
+            ' which keeps NextGrid far inside the array bounds.
+            GlobalVariables.NextGrid = 1
             GlobalVariables.QSOCount = 0
             Dim objReader2 As StreamReader
-            Dim myStopWatch As Stopwatch = New Stopwatch
             objReader2 = New StreamReader(path)
-            myStopWatch.Restart()
             ' The whole file is read once here only to count lines for the progress percentage. An
             ' empty file skips the loop, so no division by zero occurs.
             numlines = System.IO.File.ReadAllLines(path).Length
             Do Until objReader2.EndOfStream
-                GlobalVariables.Lines(GlobalVariables.j) = objReader2.ReadLine
+                GlobalVariables.Lines(GlobalVariables.NextGrid) = objReader2.ReadLine
                 GlobalVariables.QSOCount = GlobalVariables.QSOCount + 1
                 ' Progress is updated every 1000 lines, and Refresh repaints the label because the
                 ' loop holds the UI thread. At 3000 of 12000 lines it shows 25%.
@@ -209,7 +205,7 @@ Partial Public Class Form1
                     Label1.Text = "Loading: " & CInt(GlobalVariables.QSOCount / numlines * 100) & "%"
                     Me.Label1.Refresh()
                 End If
-                Dim s1 As String = GlobalVariables.Lines(GlobalVariables.j)
+                Dim s1 As String = GlobalVariables.Lines(GlobalVariables.NextGrid)
                 ' The grid is the last four characters of each line, or the whole of a shorter line.
                 Dim grid As String = Strings.Right(s1, 4)
                 Dim gridvar As Integer
@@ -218,7 +214,7 @@ Partial Public Class Form1
                 gridvar = 0
                 ' Searches the grids stored so far. On a match, gridtest keeps that slot index for
                 ' the branch below.
-                For gridtest = 1 To GlobalVariables.j - 1
+                For gridtest = 1 To GlobalVariables.NextGrid - 1
                     If grid = GlobalVariables.Grid(gridtest) Then
                         gridvar = 1
                         Exit For
@@ -384,17 +380,17 @@ Partial Public Class Form1
                             ' Column in pixels is the field letter offset plus the square digit
                             ' offset. For "JO31", J gives 402 and 3 gives 13, so the station sits
                             ' at x = 415.
-                            FT8feld = CShort(mhz14 + mhz18)
+                            FT8feld = mhz14 + mhz18
                             ' Row in pixels, with north at the top: 400 minus the latitude
                             ' offset, shifted by 44.44 - 2.222. For "JO31", O gives 333 and 1
                             ' gives 2, so 400 - 333 - 2 + 42.218 = 107.218, which becomes 107 in
                             ' the Short.
                             line = 400 - mhz17 - crr + 44.44 - 2.222
-                            GlobalVariables.Latit(GlobalVariables.j) = line
-                            GlobalVariables.Longit(GlobalVariables.j) = FT8feld
-                            GlobalVariables.Report(GlobalVariables.j) = report
-                            GlobalVariables.Grid(GlobalVariables.j) = grid
-                            GlobalVariables.j = GlobalVariables.j + 1
+                            GlobalVariables.Latit(GlobalVariables.NextGrid) = line
+                            GlobalVariables.Longit(GlobalVariables.NextGrid) = FT8feld
+                            GlobalVariables.Report(GlobalVariables.NextGrid) = report
+                            GlobalVariables.Grid(GlobalVariables.NextGrid) = grid
+                            GlobalVariables.NextGrid = GlobalVariables.NextGrid + 1
                         ElseIf gridvar = 1 Then
                             If report > GlobalVariables.Report(gridtest) Then
                                 GlobalVariables.Report(gridtest) = report
@@ -403,9 +399,8 @@ Partial Public Class Form1
                     End If
                 End If
             Loop
-            myStopWatch.Stop()
             objReader2.Close()
-            Label1.Text = "Number of loaded records: " & CStr(GlobalVariables.QSOCount)
+            Label1.Text = "Number of loaded records: " & GlobalVariables.QSOCount
             ' Plotting the loaded log becomes available once a file has been read.
             PlotFT8ToolStripMenuItem.Enabled = True
             PlotMapToolStripMenuItem.Enabled = False
@@ -421,7 +416,7 @@ Partial Public Class Form1
 
         Label4.Text = "N"
 
-        For i = 1 To GlobalVariables.j - 1
+        For i = 1 To GlobalVariables.NextGrid - 1
             pen = New Pen(Color.Red, 2)
             Dim rep As Single = GlobalVariables.Report(i)
 
@@ -464,7 +459,7 @@ Partial Public Class Form1
         gr.Dispose()
         color4.Dispose()
 
-        Label1.Text = "Total Number of Plotted Grids: " & CStr(GlobalVariables.j - 1)
+        Label1.Text = "Total Number of Plotted Grids: " & GlobalVariables.NextGrid - 1
         Label10.Text = "The map displays the highest recorded S/N Ratio for each Grid"
         ' Right-aligns the label against x = 800.
         Label10.Location = New Point(800 - Label10.Width, 406)

@@ -21,7 +21,7 @@ Public Class Ft8Tests
                 LoadFt8(main)
 
                 Assert.Equal("Number of loaded records: 5", Text(main, "Label1"))
-                Assert.Equal(3, Form1.GlobalVariables.j)
+                Assert.Equal(3, Form1.GlobalVariables.NextGrid)
                 Assert.Equal("JO31", Form1.GlobalVariables.Grid(1))
                 Assert.Equal("FN42", Form1.GlobalVariables.Grid(2))
                 Assert.Equal(-15.0F, Form1.GlobalVariables.Report(1))
