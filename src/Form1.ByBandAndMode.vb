@@ -10,7 +10,7 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "80M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Green, 3)
+                Dim pen1 As New Pen(Color.Green, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 ' Longit and Latit are used as pixel positions as they are, with no scaling here.
@@ -19,9 +19,9 @@ Partial Public Class Form1
                 rect1.Width = 1
                 rect1.Height = 1
                 ' A 1x1 ellipse drawn with a 3-pixel pen shows up as a small dot.
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -46,16 +46,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "160M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Red, 3)
+                Dim pen1 As New Pen(Color.Red, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -67,16 +67,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "60M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Black, 3)
+                Dim pen1 As New Pen(Color.Black, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -87,16 +87,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "40M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Blue, 3)
+                Dim pen1 As New Pen(Color.Blue, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -107,16 +107,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "30M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Brown, 3)
+                Dim pen1 As New Pen(Color.Brown, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -127,16 +127,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "20M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Fuchsia, 3)
+                Dim pen1 As New Pen(Color.Fuchsia, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -147,16 +147,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "17M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Lime, 3)
+                Dim pen1 As New Pen(Color.Lime, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -167,16 +167,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "15M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.MediumPurple, 3)
+                Dim pen1 As New Pen(Color.MediumPurple, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -187,16 +187,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "12M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.HotPink, 3)
+                Dim pen1 As New Pen(Color.HotPink, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -208,16 +208,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "10M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.LightGreen, 3)
+                Dim pen1 As New Pen(Color.LightGreen, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -228,16 +228,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = "6M" Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(Color.Salmon, 3)
+                Dim pen1 As New Pen(Color.Salmon, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -254,16 +254,16 @@ Partial Public Class Form1
         For t = 1 To GlobalVariables.QSOCount
             If GlobalVariables.band(t) = BandName Then
                 Dim g As Graphics
-                Dim brush1 As New Pen(BandColor, 3)
+                Dim pen1 As New Pen(BandColor, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 rect1.X = GlobalVariables.Longit(t)
                 rect1.Y = GlobalVariables.Latit(t)
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
         Next
         Label1.Text = "Number of QSOs: " & GlobalVariables.QSOCount & " - Number of Confirmed QSOs: " & GlobalVariables.QSLCount
@@ -348,7 +348,7 @@ Partial Public Class Form1
                 If InStr(1, StringX, "<QSL_RCVD:1>Y", CompareMethod.Text) > 0 Then confirmed = confirmed + 1
                 i = i + 1
                 Dim g As Graphics
-                Dim brush1 As New Pen(ModeColor, 3)
+                Dim pen1 As New Pen(ModeColor, 3)
                 g = Me.CreateGraphics()
                 Dim rect1 As Rectangle
                 ' Assigning a Single to an Integer field rounds to the nearest whole pixel, with
@@ -357,9 +357,9 @@ Partial Public Class Form1
                 rect1.Y = lat
                 rect1.Width = 1
                 rect1.Height = 1
-                g.DrawEllipse(brush1, rect1)
+                g.DrawEllipse(pen1, rect1)
                 g.Dispose()
-                brush1.Dispose()
+                pen1.Dispose()
             End If
             ' This runs once per line read, so the label shows running totals while the file is
             ' processed.

@@ -226,10 +226,10 @@ Partial Public Class Form1
                     mhz17 = -1
                     mhz18 = -1
                     crr = -1
-                    Dim al As String = s1.Substring(pld, 1)
+                    Dim GridChar1 As String = s1.Substring(pld, 1)
                     ' The first grid letter, A to R, sets an x offset. Each letter steps about
                     ' 44.7 pixels, so the 18 fields span about 804 pixels across.
-                    Select Case al
+                    Select Case GridChar1
                         Case "A"
                             mhz14 = 0
                         Case "B"
@@ -267,10 +267,10 @@ Partial Public Class Form1
                         Case "R"
                             mhz14 = 759
                     End Select
-                    Dim it As String = s1.Substring(pld + 1, 1)
+                    Dim GridChar2 As String = s1.Substring(pld + 1, 1)
                     ' The second grid letter sets a y offset of about 22.2 pixels per letter. It
                     ' is subtracted from 400 later, so A ends up lowest on the map.
-                    Select Case it
+                    Select Case GridChar2
                         Case "A"
                             mhz17 = 22
                         Case "B"
@@ -308,10 +308,10 @@ Partial Public Class Form1
                         Case "R"
                             mhz17 = 400
                     End Select
-                    Dim mal As String = s1.Substring(pld + 2, 1)
+                    Dim GridChar3 As String = s1.Substring(pld + 2, 1)
                     ' The third grid character is a digit that steps about 4.47 pixels, a tenth of
                     ' one field, so 9 gives 40.
-                    Select Case mal
+                    Select Case GridChar3
                         Case "0"
                             mhz18 = 0
                         Case "1"
@@ -333,10 +333,10 @@ Partial Public Class Form1
                         Case "9"
                             mhz18 = 40
                     End Select
-                    Dim mall As String = s1.Substring(pld + 3, 1)
+                    Dim GridChar4 As String = s1.Substring(pld + 3, 1)
                     ' The fourth grid character is a digit that steps about 2.22 pixels, a tenth
                     ' of one latitude field.
-                    Select Case mall
+                    Select Case GridChar4
                         Case "0"
                             crr = 0
                         Case "1"
